@@ -40,14 +40,14 @@ Public Class Verylong
         ' both unchanged.
         Try
             Dim z As String = ""
-            Dim i, j As Short
+            Dim i, j As Integer
             Dim tx, ty As ULong
             'Initialisation des tailles de teste (le nombre de caractéres de chaque chaine
             tx = x.Length : ty = y.Length
             'Tester si X est plus grande en taille que Y
             If ty > tx Then
                 'Dans le cas ou Y est plus grande on remplit X par des "0" Son debut
-                For i = 1 To CShort(ty - tx)
+                For i = 1 To CInt(ty - tx)
                     'Z = 0000
                     z = z + "0"
                 Next
@@ -55,7 +55,7 @@ Public Class Verylong
                 'X = 0000X
                 x = z + x
             ElseIf tx > ty Then
-                For j = 1 To CShort(tx - ty)
+                For j = 1 To CInt(tx - ty)
                     'Z = 0000
                     z = z + "0"
                 Next
@@ -120,7 +120,7 @@ Public Class Verylong
 
         longueu = x.Length
         'Demarrage de la boucle For pour calculer 
-        For i As ULong = 0 To longueu - 1
+        For i As Long = 0 To longueu - 1
             ' Digits are added from the right. longueu - i runs from longueu down to 1 because
             ' GetChar is 1-based. The carry never exceeds 1, since 9+9+1 = 19.
             unit = Val(GetChar(x, CInt(longueu - i))) + Val(GetChar(y, CInt(longueu - i))) + s
@@ -164,9 +164,9 @@ Public Class Verylong
         ReDim tabPart(longueur2 - 1)
         'traitement 
         ' First part : Multiplay Verylong 1 to character to and stock de resulte into array of string
-        For j As ULong = 0 To longueur2 - 1
+        For j As Long = 0 To longueur2 - 1
 
-            For i As ULong = 0 To longueur1 - 1
+            For i As Long = 0 To longueur1 - 1
                 'calcule à chaque caratere
                 'On deplace à chaque les dizaines et unites
                 unit = Val(GetChar(x, CInt(longueur1 - i))) * Val(GetChar(y, CInt(j + 1))) + s
@@ -199,7 +199,7 @@ Public Class Verylong
 
         ' Stock each item of array into instance of Verylong  
         Dim tab(longueur2 - 1) As Verylong
-        For i As ULong = 0 To longueur2 - 1
+        For i As Long = 0 To longueur2 - 1
             tab(i) = New Verylong
             tab(i).Value = tabPart(i)
             ' res starts with an empty Value, which Fillstr pads to all zeros, so the first
@@ -213,19 +213,21 @@ Public Class Verylong
 #End Region
 
     Public Shared Operator +(x As Verylong, y As Double) As Verylong
-        y = CStr(y)
+        If y < 0 OrElse y <> Math.Floor(y) Then Throw New ArgumentOutOfRangeException(NameOf(y), y, "A Verylong holds only non-negative whole numbers.")
 
         Dim z As New Verylong()
-        z.Value = CStr(y)
+        ' Written out in full digits: CStr keeps only 15 digits and gives an exponent from 1E15 on.
+        z.Value = New System.Numerics.BigInteger(y).ToString()
 
         ' The operands are swapped, which the sum does not depend on.
         Return z + x
     End Operator
 
     Public Shared Operator *(x As Verylong, y As Double) As Verylong
-        y = CStr(y)
+        If y < 0 OrElse y <> Math.Floor(y) Then Throw New ArgumentOutOfRangeException(NameOf(y), y, "A Verylong holds only non-negative whole numbers.")
         Dim z As New Verylong()
-        z.Value = CStr(y)
+        ' Written out in full digits: CStr keeps only 15 digits and gives an exponent from 1E15 on.
+        z.Value = New System.Numerics.BigInteger(y).ToString()
 
         Return z * x
     End Operator
