@@ -36,10 +36,10 @@ Public Class VerylongTests
 
     <Fact>
     Public Sub FillstrPadsTheShorterString()
-        Dim x = "7", y = "1234"
+        Dim x = "7", y = New String("1"c, 32769)
         Verylong.Fillstr(x, y)
-        Assert.Equal("0007", x)
-        Assert.Equal("1234", y)
+        Assert.Equal(New String("0"c, 32768) & "7", x)
+        Assert.Equal(New String("1"c, 32769), y)
         x = "1234" : y = "7"
         Verylong.Fillstr(x, y)
         Assert.Equal("1234", x)
@@ -48,9 +48,6 @@ Public Class VerylongTests
         Verylong.Fillstr(x, y)
         Assert.Equal("12", x)
         Assert.Equal("34", y)
-        x = "7" : y = New String("1"c, 32769)
-        Verylong.Fillstr(x, y)
-        Assert.Equal(New String("0"c, 32768) & "7", x)
     End Sub
 
     <Fact>
