@@ -106,7 +106,7 @@ Public Class Verylong
     Public Shared Operator +(v1 As Verylong, v2 As Verylong) As Verylong
         Dim s As Short = 0
         Dim unit As Integer = 0
-        Dim longueu As Long
+        Dim longueur As Long
         Dim valS As String = ""
         Dim x, y As String
         'Creation d'un nouveau Verylong 
@@ -118,12 +118,12 @@ Public Class Verylong
         'Appel a la methode de remplissage da la chaine par 
         Verylong.Fillstr(x, y)
 
-        longueu = x.Length
+        longueur = x.Length
         'Demarrage de la boucle For pour calculer 
-        For i As Long = 0 To longueu - 1
-            ' Digits are added from the right. longueu - i runs from longueu down to 1 because
+        For i As Long = 0 To longueur - 1
+            ' Digits are added from the right. longueur - i runs from longueur down to 1 because
             ' GetChar is 1-based. The carry never exceeds 1, since 9+9+1 = 19.
-            unit = Val(GetChar(x, CInt(longueu - i))) + Val(GetChar(y, CInt(longueu - i))) + s
+            unit = Val(GetChar(x, CInt(longueur - i))) + Val(GetChar(y, CInt(longueur - i))) + s
             'test si unit superieur a neuf
             If unit > 9 Then
                 unit = unit - 10
