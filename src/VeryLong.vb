@@ -149,15 +149,14 @@ Public Class Verylong
         Dim s As Short = 0
         Dim unit As Integer = 0
         Dim longueur1, longueur2 As Long
-        Dim valS As String
         'Creer un nouvel objet pour traiter 
 
         Dim res As New Verylong
-        Dim valUnitPart1, resPart1 As String
+        Dim valUnitPart1 As String
         Dim x, y As String
         'initialiser les pour de calculs 
 
-        valS = "" : valUnitPart1 = "" : x = v1.Value.ToString : y = v2.Value.ToString
+        valUnitPart1 = "" : x = v1.Value.ToString : y = v2.Value.ToString
         'Nombre de caractère 
         longueur1 = x.Length : longueur2 = y.Length
         Dim tabPart As String()
