@@ -63,7 +63,7 @@ Public Class Verylong
                 y = z + y
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     '*****************************************************************************
@@ -175,7 +175,7 @@ Public Class Verylong
                     ' One digit product plus carry reaches at most 9*9+8 = 89, so the carry can be
                     ' up to 8 and must be divided out rather than just reduced by 10.
                     s = Math.Truncate(unit / 10)
-                    unit = Math.Truncate(unit - 10 * s)
+                    unit = unit - 10 * s
                 Else
                     s = 0
                 End If
@@ -189,7 +189,7 @@ Public Class Verylong
 
             'stocker le resultat de le premire elements dans un tableau
 
-            tabPart(j) = Verylong.mult10(valUnitPart1, CLng(longueur2 - j - 1))
+            tabPart(j) = Verylong.mult10(valUnitPart1, longueur2 - j - 1)
             ' Reset the row and its carry so the next digit of y starts clean.
             valUnitPart1 = ""
             s = 0
