@@ -74,13 +74,11 @@ Public Class Verylong
         Dim longue As Long
         Dim i As Long
         Dim resultat As String
-        Dim aux As String
         resultat = ""
         longue = Len(x)
         For i = 0 To longue - 1
             'Modélisation du mot en commence par la dernier lettre
-            aux = Mid(x, longue - i, 1)
-            resultat = resultat & aux
+            resultat = resultat & Mid(x, longue - i, 1)
         Next i
 
         StrInv = resultat
